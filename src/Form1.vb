@@ -841,13 +841,13 @@ Public Class Form1
             FileSize_aux = FileSize
         End If
         ' These checks scan the open file, not Name.
-        If (FindCode("225664EC00000000") > 0 And FindCode("C23FA36000000024") < 0) Then
+        If (FindCode("225664EC00000000") > 0 And FindCode("C23FA36000000024") = 0) Then
             If FileSize_aux <> -1 Then FileSize = FileSize_aux
             ' Byte length is half the hex string length.
             AddLine(FileSize - 8, HexStringToByteArray(UsaCode), UsaCode.Length / 2, Name)
-        ElseIf (FindCode("225683EC00000000") > 0 And FindCode("C23FA36000000024") < 0) Then 'EuroCode
+        ElseIf (FindCode("225683EC00000000") > 0 And FindCode("C23FA36000000024") = 0) Then 'EuroCode
             If FileSize_aux <> -1 Then FileSize = FileSize_aux
-            AddLine(FileSize - 8, HexStringToByteArray(UsaCode), EuroCode.Length / 2, Name)
+            AddLine(FileSize - 8, HexStringToByteArray(EuroCode), EuroCode.Length / 2, Name)
             MsgBox("Added the PAL version of the ASL code")
         Else
             If FileSize_aux <> -1 Then FileSize = FileSize_aux

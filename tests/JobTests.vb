@@ -56,4 +56,13 @@ Public Class JobTests
         Assert.True(form.Enabled)
     End Sub
 
+    <Fact>
+    Public Sub AddAslCodeGivesAPalFileThePalLoader()
+        NewFolder("225683EC00000000")
+        Dim form As Form1 = Start()
+        Assert.Equal({"Added the PAL version of the ASL code"}, Answering(AddressOf form.Button2.PerformClick))
+        Assert.Equal("OK (PAL)", form.Label4.Text)
+        Assert.Equal(Head & "225683EC00000000" & Codes.EuroCode & Tail, FileHex())
+    End Sub
+
 End Class
