@@ -56,12 +56,12 @@ Public Class Form2
     ''' Writes bytes 0-1 and byte 3 of the picked combo; its other bytes stay as they are.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim buttons As Integer = 0
+        Dim buttons As Integer = 0, line As Integer = ComboOffset()
         For Each box As CheckBox In Boxes()
             If box.Checked Then buttons = buttons Or box.Tag
         Next
-        f1.WriteToFile(ComboOffset(), Form1.HexStringToByteArray(f1.mstring(buttons \ 256) & f1.mstring(buttons Mod 256)), 2)
-        f1.WriteToFile(ComboOffset() + 3, Form1.HexStringToByteArray(f1.mstring(ComboBox2.SelectedIndex)))
+        f1.WriteToFile(line, Form1.HexStringToByteArray(f1.mstring(buttons \ 256) & f1.mstring(buttons Mod 256)), 2)
+        f1.WriteToFile(line + 3, Form1.HexStringToByteArray(f1.mstring(ComboBox2.SelectedIndex)))
     End Sub
 
     Private Sub Form2_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
