@@ -55,6 +55,13 @@ Public Module Gct
     End Function
 
     ''' <summary>
+    ''' The stage names in Form1's list, in order.
+    ''' </summary>
+    Public Function Listed(ByVal form As Form1) As String()
+        Return form.ListBox1.Items.Cast(Of String)().ToArray()
+    End Function
+
+    ''' <summary>
     ''' Raises an event through the control's own On... method, e.g. Raise(label, "OnDoubleClick").
     ''' </summary>
     Public Sub Raise(ByVal c As Control, ByVal method As String, Optional ByVal e As EventArgs = Nothing)

@@ -84,10 +84,10 @@ Public Class JobTests
         Dim form As Form1 = Start()
         Answering(AddressOf form.MenuItem2.PerformClick, other)
         Assert.Equal("..second.gct", form.Label1.Text)
-        Assert.Equal({"STGKART"}, form.ListBox1.Items.Cast(Of String)())
+        Assert.Equal({"STGKART"}, Listed(form))
         WriteHex(other, Head & WithStages(Codes.UsaCode, Stage("KART", 0), Stage("BATT", 0)) & Tail)
         form.Button1.PerformClick()
-        Assert.Equal({"STGKART", "STGBATTLEFIELD"}, form.ListBox1.Items.Cast(Of String)())
+        Assert.Equal({"STGKART", "STGBATTLEFIELD"}, Listed(form))
     End Sub
 
     <Fact>
@@ -137,7 +137,7 @@ Public Class JobTests
     Public Sub StagesAreListedAndBrowsed()
         NewFolder(WithStages(Codes.UsaCode, Stage("BATT", 1, "0100000000000000"), Stage("KART", 2), Stage("DONK", 3)))
         Dim form As Form1 = Start()
-        Assert.Equal({"STGBATTLEFIELD", "STGKART", "STGDONKEY"}, form.ListBox1.Items.Cast(Of String)())
+        Assert.Equal({"STGBATTLEFIELD", "STGKART", "STGDONKEY"}, Listed(form))
         Assert.Equal({"BATT", "1", "1"}, {form.TextBox1.Text, form.TextBox2.Text, form.TextBox3.Text})
         Raise(form.Button3, "OnClick")
         Assert.Equal({"KART", "0", "2"}, {form.TextBox1.Text, form.TextBox2.Text, form.TextBox3.Text})
@@ -157,7 +157,7 @@ Public Class JobTests
         form.TextBox3.Text = "5"
         form.Button6.PerformClick()
         Assert.Equal(Head & WithStages(Codes.UsaCode, Stage("KART", 0), Stage("BATT", 5)) & Tail, FileHex())
-        Assert.Equal({"STGKART", "STGBATTLEFIELD"}, form.ListBox1.Items.Cast(Of String)())
+        Assert.Equal({"STGKART", "STGBATTLEFIELD"}, Listed(form))
     End Sub
 
     <Fact>
@@ -166,7 +166,7 @@ Public Class JobTests
         Dim form As Form1 = Start()
         Enter(form.TextBox1, "kart")
         Assert.Equal(Head & WithStages(Codes.UsaCode, Stage("KART", 4, "0100000000000000")) & Tail, FileHex())
-        Assert.Equal({"STGKART"}, form.ListBox1.Items.Cast(Of String)())
+        Assert.Equal({"STGKART"}, Listed(form))
     End Sub
 
     <Fact>
@@ -196,7 +196,7 @@ Public Class JobTests
         Dim form As Form1 = Start()
         form.Button9.PerformClick()
         Assert.Equal(Head & WithStages(Codes.UsaCode, Stage("KART", 0)) & Tail, FileHex())
-        Assert.Equal({"STGKART"}, form.ListBox1.Items.Cast(Of String)())
+        Assert.Equal({"STGKART"}, Listed(form))
     End Sub
 
     <Fact>
@@ -215,7 +215,7 @@ Public Class JobTests
         Dim said As List(Of String) = Answering(AddressOf form.Button11.PerformClick, IO.Path.GetFullPath("in.gct"), Nothing)
         Assert.Equal("STGKART is already in your code", said(1))
         Assert.Equal(Head & WithStages(Codes.UsaCode, Stage("KART", 0), Stage("BATT", 3, "0100000000000000")) & Tail, FileHex())
-        Assert.Equal({"STGKART", "STGBATTLEFIELD"}, form.ListBox1.Items.Cast(Of String)())
+        Assert.Equal({"STGKART", "STGBATTLEFIELD"}, Listed(form))
     End Sub
 
     <Fact>
@@ -234,9 +234,9 @@ Public Class JobTests
         NewFolder(WithStages(Codes.UsaNewCode_v2, Stage("BATT", 0)))
         Dim form As Form1 = Start()
         Assert.True(form.Button13.Visible)
-        Assert.Equal({"STGBATTLEFIELD"}, form.ListBox1.Items.Cast(Of String)())
+        Assert.Equal({"STGBATTLEFIELD"}, Listed(form))
         form.Button13.PerformClick()
-        Assert.Equal({"NO DATA"}, form.ListBox1.Items.Cast(Of String)())
+        Assert.Equal({"NO DATA"}, Listed(form))
         form.TextBox1.Text = "KART"
         form.Button6.PerformClick()
         Assert.Equal(Head & WithStages(Codes.UsaNewCode_v2, Stage("BATT", 0)).Replace("44000000005A7CB46620000100000000", "44000000005A7CB46620000200000000" & Stage("KART", 0)) & Tail, FileHex())

@@ -3,10 +3,6 @@
 ''' </summary>
 Public Class RuleTests
 
-    Private Shared Function Listed(ByVal form As Form1) As String()
-        Return form.ListBox1.Items.Cast(Of String)().ToArray()
-    End Function
-
     <Fact>
     Public Sub StageNamesComeFromTheTableThePrefixesAndExNumbers()
         Assert.Equal("STGBATTLEFIELD", Codes.GetStageName("batt"))
