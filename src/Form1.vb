@@ -595,6 +595,7 @@ Public Class Form1
             WriteToFile(offset1 + 2, HexStringToByteArray(aux & Hex(rq)), 2)
             NLines += 1
             If opt = 0 Then
+                offset = offset2 + 8 * Integer.Parse(TextBox2.Text) + 8
                 Return 0
             End If
             If NLines < 3 Then offset = FindASL()

@@ -179,14 +179,19 @@ Public Class JobTests
 
     <Fact>
     Public Sub PlusAndMinusAddAndRemoveAComboLine()
-        NewFolder(WithStages(Codes.UsaCode, Stage("BATT", 0, "0100000000000000"), Stage("KART", 0)))
+        NewFolder(WithStages(Codes.UsaCode, Stage("BATT", 0, "0100000000000000"), Stage("KART", 0), Stage("DONK", 0)))
         Dim form As Form1 = Start()
         form.Button4.PerformClick()
         Assert.Equal("2", form.TextBox2.Text)
-        Assert.Equal(Head & WithStages(Codes.UsaCode, Stage("BATT", 0, "0100000000000000", "0000000000000000"), Stage("KART", 0)) & Tail, FileHex())
+        Assert.Equal(Head & WithStages(Codes.UsaCode, Stage("BATT", 0, "0100000000000000", "0000000000000000"), Stage("KART", 0), Stage("DONK", 0)) & Tail, FileHex())
         form.Button5.PerformClick()
+        form.ListBox1.SelectedIndex = 2
+        Raise(form.ListBox1, "OnClick")
+        Assert.Equal("DONK", form.TextBox1.Text)
+        form.ListBox1.SelectedIndex = 0
+        Raise(form.ListBox1, "OnClick")
         form.Button5.PerformClick()
-        Assert.Equal(Head & WithStages(Codes.UsaCode, Stage("BATT", 0), Stage("KART", 0)) & Tail, FileHex())
+        Assert.Equal(Head & WithStages(Codes.UsaCode, Stage("BATT", 0), Stage("KART", 0), Stage("DONK", 0)) & Tail, FileHex())
         Assert.False(form.Button7.Enabled)
     End Sub
 
