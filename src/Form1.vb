@@ -1293,6 +1293,7 @@ Public Class Form1
         Else
             Return -1
         End If
+        If dir <= 0 Then Return -1
         ' A fixed 37 lines are removed before the replacement is inserted at the same offset.
         If version = "PAL" Or version = "NTSC" Then
             For cont As Integer = 1 To 37

@@ -131,6 +131,9 @@ Public Class JobTests
         Assert.Equal(Head & WithStages(Codes.EuroCode, stages) & Tail, FileHex())
         Raise(form.Label4, "OnDoubleClick")
         Assert.Equal(Head & WithStages(Codes.UsaCode, stages) & Tail, FileHex())
+        NewFolder(Codes.UsaNewCode_v2)
+        Raise(Start().Label4, "OnDoubleClick")
+        Assert.Equal(Head & Codes.UsaNewCode_v2 & Tail, FileHex())
     End Sub
 
     <Fact>
