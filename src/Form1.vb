@@ -338,7 +338,8 @@ Public Class Form1
             Next
             FS.Close()
         Catch ex As Exception
-            FS.Close()
+            MsgBox(ex.ToString, MsgBoxStyle.Critical)
+            If FS IsNot Nothing Then FS.Close()
         End Try
         Return written
     End Function
@@ -745,7 +746,7 @@ Public Class Form1
                     MsgBox("That stage name is already in use, edit the existing entry instead")
                     TryToOpen()
                     Exit Sub
-                ElseIf (ListBox1.FindString(GetStageName(work2)) And Not ListBox1.SelectedItem = "NO DATA") Then
+                ElseIf ((ListBox1.FindString(GetStageName(work2)) < 0 Or ListBox1.SelectedItem = GetStageName(work2)) And Not ListBox1.SelectedItem = "NO DATA") Then
                     ' Only the 4 name bytes change; the count and randoms stay.
                     WriteToFile(offset2 + 8, HexStringToByteArray(StringToHex(work2)), 4)
                 ElseIf ListBox1.SelectedItem = "NO DATA" Then
@@ -1120,6 +1121,7 @@ Public Class Form1
             End If
 
         Catch ex As Exception
+            MsgBox(ex.ToString, MsgBoxStyle.Critical)
         End Try
 
 
