@@ -84,8 +84,8 @@ Public Class Form1
             While offset <= FS.Length
                 FS.Seek(offset, System.IO.SeekOrigin.Begin)
                 FS.Read(barray, 0, 8)
-                work = mstring(barray(0)) & mstring(barray(1)) & mstring(barray(2)) & mstring(barray(3)) _
-                    & mstring(barray(4)) & mstring(barray(5)) & mstring(barray(6)) & mstring(barray(7))
+                work = ByteToHex(barray(0)) & ByteToHex(barray(1)) & ByteToHex(barray(2)) & ByteToHex(barray(3)) _
+                    & ByteToHex(barray(4)) & ByteToHex(barray(5)) & ByteToHex(barray(6)) & ByteToHex(barray(7))
 
                 If work = "44000000005A7D00" Or work = "44000000005A7CB0" Or work = "44000000005A7CB4" Then
                     Label4.Text = "OK"
@@ -95,7 +95,7 @@ Public Class Form1
                     FS.Read(barray, 0, 8)
 
                     ' Bytes 2 and 3 are read big-endian, e.g. 00 0C gives "000C", which is 12.
-                    NLines = Int32.Parse((mstring(barray(2)) & mstring(barray(3))), Globalization.NumberStyles.HexNumber)
+                    NLines = Int32.Parse((ByteToHex(barray(2)) & ByteToHex(barray(3))), Globalization.NumberStyles.HexNumber)
                     ' Closed before FindCode, which opens the file itself. File.Open without a
                     ' share mode allows no second open.
                     FS.Close()
@@ -176,10 +176,10 @@ Public Class Form1
     ''' <summary>
     ''' Two uppercase hex digits, e.g. 10 gives "0A" and 255 gives "FF".
     ''' </summary>
-    Public Function mstring(ByVal bytes As Byte) As String
-        mstring = ""
-        If bytes < 16 Then mstring = "0"
-        mstring = mstring & Hex(bytes)
+    Public Function ByteToHex(ByVal value As Byte) As String
+        ByteToHex = ""
+        If value < 16 Then ByteToHex = "0"
+        ByteToHex = ByteToHex & Hex(value)
     End Function
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -312,9 +312,9 @@ Public Class Form1
         Try
             For temp = 0 To num - 1
                 If text Then
-                    work += Chr(Int32.Parse((mstring(barray(temp))), Globalization.NumberStyles.HexNumber))
+                    work += Chr(Int32.Parse((ByteToHex(barray(temp))), Globalization.NumberStyles.HexNumber))
                 Else
-                    work += mstring(barray(temp))
+                    work += ByteToHex(barray(temp))
                 End If
             Next
             FS.Close()
@@ -334,7 +334,7 @@ Public Class Form1
             FS.Seek(offset, System.IO.SeekOrigin.Begin)
             FS.Write(writemem, 0, num)
             For x = 1 To num
-                written = written & mstring(writemem(x - 1))
+                written = written & ByteToHex(writemem(x - 1))
             Next
             FS.Close()
         Catch ex As Exception
@@ -356,8 +356,8 @@ Public Class Form1
         FS.Seek(offset + 8, System.IO.SeekOrigin.Begin)
         FS.Read(barray, 0, 8)
         TextBox1.Text = Chr(barray(0)) & Chr(barray(1)) & Chr(barray(2)) & Chr(barray(3))
-        TextBox2.Text = Byte.Parse(mstring(barray(4)), Globalization.NumberStyles.HexNumber)
-        TextBox3.Text = Byte.Parse(mstring(barray(5)), Globalization.NumberStyles.HexNumber)
+        TextBox2.Text = Byte.Parse(ByteToHex(barray(4)), Globalization.NumberStyles.HexNumber)
+        TextBox3.Text = Byte.Parse(ByteToHex(barray(5)), Globalization.NumberStyles.HexNumber)
         offset2 = offset
         offset = offset + (8 * barray(4)) + 8
         If offset > FS.Length Then FS.Seek(offset2 + 12, System.IO.SeekOrigin.Begin)
@@ -534,7 +534,7 @@ Public Class Form1
             If (opt = 0 Or ListBox1.FindString(GetStageName(TextBox1.Text.ToUpper)) < 0) Then
                 ' Header line layout: 4 name bytes, count 00, randoms byte, 2 zero bytes. Example:
                 ' "DONK" with randoms 5 gives 444F4E4B 00 05 0000.
-                stringadd = StringToHex(TextBox1.Text.ToUpper) & "00" & mstring(CByte(TextBox3.Text)) & "0000"
+                stringadd = StringToHex(TextBox1.Text.ToUpper) & "00" & ByteToHex(CByte(TextBox3.Text)) & "0000"
                 Byteofdata = HexStringToByteArray(stringadd)
                 If TextBox1.Text.ToUpper = "EX00" Then
                     ' If STGEX01 through STGEXnn are all listed, the new entry becomes EX(n+1)
@@ -583,7 +583,7 @@ Public Class Form1
             ' + 16 + 16 = 132.
             If opt = 0 Then
                 Dim NCodedata As Integer = Int32.Parse(ReadFromFile(offset + 4 + 8), Globalization.NumberStyles.HexNumber)
-                WriteToFile(offset + 4 + 8, HexStringToByteArray(mstring(NCodedata + 1)))
+                WriteToFile(offset + 4 + 8, HexStringToByteArray(ByteToHex(NCodedata + 1)))
                 AddLine(offset + 16 + 8 * NCodedata, HexStringToByteArray("0000000000000000"))
             End If
             ' The block's count at offset1 + 2 is kept equal to its total lines and written as 4
@@ -620,12 +620,12 @@ Public Class Form1
         TextBox2.Text = Integer.Parse(TextBox2.Text) - 1
         removeline(offset2 + 8, TextBox2.Text + 1)
         Dim NextCount As Integer = TextBox2.Text
-        Dim Tempmstring As String = ""
-        If NextCount < 16 Then Tempmstring = "0"
+        Dim padding As String = ""
+        If NextCount < 16 Then padding = "0"
         ' A count of -1 means the header itself was removed, so no count byte is written and the
         ' view is reloaded below.
         If NextCount > -1 Then
-            WriteToFile(offset2 + 12, HexStringToByteArray(Tempmstring & Hex(NextCount)))
+            WriteToFile(offset2 + 12, HexStringToByteArray(padding & Hex(NextCount)))
         End If
         ' Steps the cursor back one line to follow the shortened entry.
         offset -= 8
@@ -898,8 +898,8 @@ Public Class Form1
             For tempoffset = 0 To FS.Length
                 FS.Seek(tempoffset, System.IO.SeekOrigin.Begin)
                 FS.Read(barray, 0, 8)
-                work = mstring(barray(0)) & mstring(barray(1)) & mstring(barray(2)) & mstring(barray(3)) _
-                    & mstring(barray(4)) & mstring(barray(5)) & mstring(barray(6)) & mstring(barray(7))
+                work = ByteToHex(barray(0)) & ByteToHex(barray(1)) & ByteToHex(barray(2)) & ByteToHex(barray(3)) _
+                    & ByteToHex(barray(4)) & ByteToHex(barray(5)) & ByteToHex(barray(6)) & ByteToHex(barray(7))
                 If work = ToFind Then
                     FS.Close()
                     Return tempoffset

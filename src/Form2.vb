@@ -60,8 +60,8 @@ Public Class Form2
         For Each box As CheckBox In Boxes()
             If box.Checked Then buttons = buttons Or box.Tag
         Next
-        f1.WriteToFile(line, Form1.HexStringToByteArray(f1.mstring(buttons \ 256) & f1.mstring(buttons Mod 256)), 2)
-        f1.WriteToFile(line + 3, Form1.HexStringToByteArray(f1.mstring(ComboBox2.SelectedIndex)))
+        f1.WriteToFile(line, Form1.HexStringToByteArray(f1.ByteToHex(buttons \ 256) & f1.ByteToHex(buttons Mod 256)), 2)
+        f1.WriteToFile(line + 3, Form1.HexStringToByteArray(f1.ByteToHex(ComboBox2.SelectedIndex)))
     End Sub
 
     Private Sub Form2_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
