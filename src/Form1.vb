@@ -76,7 +76,7 @@ Public Class Form1
         Dim barray(7) As Byte
         offset = 0
         Dim work As String
-        Dim NTSC As Object = (offset = 0)
+        Dim NTSC As Boolean = (offset = 0)
 
         Try
             FS = System.IO.File.Open(GlobalName, System.IO.FileMode.Open)
@@ -95,7 +95,7 @@ Public Class Form1
                     FS.Read(barray, 0, 8)
 
                     ' Bytes 2 and 3 are read big-endian, e.g. 00 0C gives "000C", which is 12.
-                    NLines = Int32.Parse((ByteToHex(barray(2)) & ByteToHex(barray(3))), Globalization.NumberStyles.HexNumber)
+                    NLines = Int32.Parse(ByteToHex(barray(2)) & ByteToHex(barray(3)), Globalization.NumberStyles.HexNumber)
                     ' Closed before FindCode, which opens the file itself. File.Open without a
                     ' share mode allows no second open.
                     FS.Close()
@@ -312,7 +312,7 @@ Public Class Form1
         Try
             For temp = 0 To num - 1
                 If text Then
-                    work += Chr(Int32.Parse((ByteToHex(barray(temp))), Globalization.NumberStyles.HexNumber))
+                    work += Chr(barray(temp))
                 Else
                     work += ByteToHex(barray(temp))
                 End If
@@ -356,8 +356,8 @@ Public Class Form1
         FS.Seek(offset + 8, System.IO.SeekOrigin.Begin)
         FS.Read(barray, 0, 8)
         TextBox1.Text = Chr(barray(0)) & Chr(barray(1)) & Chr(barray(2)) & Chr(barray(3))
-        TextBox2.Text = Byte.Parse(ByteToHex(barray(4)), Globalization.NumberStyles.HexNumber)
-        TextBox3.Text = Byte.Parse(ByteToHex(barray(5)), Globalization.NumberStyles.HexNumber)
+        TextBox2.Text = barray(4)
+        TextBox3.Text = barray(5)
         offset2 = offset
         offset = offset + (8 * barray(4)) + 8
         If offset > FS.Length Then FS.Seek(offset2 + 12, System.IO.SeekOrigin.Begin)
