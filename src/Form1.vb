@@ -151,8 +151,7 @@ Public Class Form1
                         End If
                     End If
                 End If
-                offset += 7
-                offset = offset + 1
+                offset += 8
             End While
             FS.Close()
             EnableItems(0)
