@@ -706,7 +706,7 @@ Public Class Form1
     ''' Enter renames the current entry, using the same code normalization as AddOption.
     ''' </summary>
     Private Sub TextBox1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyUp
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             Dim work2 As String = ""
             Try
                 If (TextBox1.Text.Length > 2 AndAlso TextBox1.Text.ToUpper.Substring(0, 3) <> "STG") Then
@@ -774,7 +774,7 @@ Public Class Form1
     ''' number, write 0.
     ''' </summary>
     Private Sub TextBox3_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox3.KeyUp
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             Try
                 Dim num As Integer = TextBox3.Text
                 If num > 255 Or num < 0 Then
@@ -1338,7 +1338,7 @@ Public Class Form1
     End Sub
 
     Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
-        MsgBox("AND: The button combination will work if you are pressing the buttons set when loading the stage, with no other imputs" & Chr(13) & Chr(10) & "OR: If any of the buttons set are detected, the combination will work, no matter if you're pressing other buttons")
+        MsgBox("AND: The button combination will work if you are pressing the buttons set when loading the stage, with no other imputs" & vbCrLf & "OR: If any of the buttons set are detected, the combination will work, no matter if you're pressing other buttons")
     End Sub
 
     Private Sub RadioButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.Click
@@ -1381,7 +1381,7 @@ Public Class Form1
         End If
 
         'temp IS THE STAGE LOADER OR CODE OFFSET
-        temp2 &= Chr(13) & Chr(10)
+        temp2 &= vbCrLf
         ' An absent marker makes FindCode give 0, so max is at most 0 and nothing is listed.
         Dim max As Integer = Math.Min(FindCode("E000000080008000", "0", temp), FindCode("4600001000000000", "0", temp) - 8)
 
@@ -1390,12 +1390,12 @@ Public Class Form1
             For cont As Integer = temp To max
                 work = ReadFromFile(cont, 8)
                 ' Each line is printed as two 8-digit words, e.g. "C23FA360 00000024".
-                temp2 &= work.Substring(0, 8) & " " & work.Substring(8, 8) & Chr(13) & Chr(10)
+                temp2 &= work.Substring(0, 8) & " " & work.Substring(8, 8) & vbCrLf
                 cont += 7
             Next
         End If
 
-        temp2 &= Chr(13) & Chr(10) & "Alternate Stage Loader Data" & Chr(13) & Chr(10)
+        temp2 &= vbCrLf & "Alternate Stage Loader Data" & vbCrLf
 
         offset = FindCode("4600001000000000")
         temp = 0
@@ -1413,7 +1413,7 @@ Public Class Form1
         For work1 = 0 To temp
             work_aux2 = ReadFromFile(offset + work1 * 8, 8)
             If work1 < temp Or work_aux2 = "E000000080008000" Then
-                temp2 &= work_aux2.Substring(0, 8) & " " & work_aux2.Substring(8, 8) & Chr(13) & Chr(10)
+                temp2 &= work_aux2.Substring(0, 8) & " " & work_aux2.Substring(8, 8) & vbCrLf
             End If
         Next
 
@@ -1423,12 +1423,12 @@ Public Class Form1
         If offset < 0 Then
             temp = -1
         Else
-            temp2 = temp2 & Chr(13) & Chr(10) & "Alternate Stage Rel Loader Data" & Chr(13) & Chr(10)
+            temp2 = temp2 & vbCrLf & "Alternate Stage Rel Loader Data" & vbCrLf
             temp = Int32.Parse(ReadFromFile(offset + 18, 2), Globalization.NumberStyles.HexNumber) + 3
         End If
         For work1 = 0 To temp
             temp2 &= ReadFromFile(offset + work1 * 8, 4) & " "
-            temp2 &= ReadFromFile(offset + work1 * 8 + 4, 4) & Chr(13) & Chr(10)
+            temp2 &= ReadFromFile(offset + work1 * 8 + 4, 4) & vbCrLf
         Next
         NewTextForm.Show()
         NewTextForm.TextBox1.Text = temp2
