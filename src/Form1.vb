@@ -297,10 +297,10 @@ Public Class Form1
         Return text & " (no stage)"
     End Function
     ''' <summary>
-    ''' Name "0" means the open file. text = True maps each byte to its character; otherwise two hex
+    ''' Name "0" means the open file. asText = True maps each byte to its character; otherwise two hex
     ''' digits per byte. barray(num) holds num + 1 bytes.
     ''' </summary>
-    Public Function ReadFromFile(ByVal offset As Integer, Optional ByVal num As Integer = 1, Optional ByVal text As Boolean = False, Optional ByVal Name As String = "0") As String
+    Public Function ReadFromFile(ByVal offset As Integer, Optional ByVal num As Integer = 1, Optional ByVal asText As Boolean = False, Optional ByVal Name As String = "0") As String
         If Name = "0" Then Name = GlobalName
         Dim temp As Integer, work As String, FS As System.IO.FileStream, barray(num) As System.Byte
         FS = System.IO.File.Open(Name, System.IO.FileMode.Open)
@@ -310,7 +310,7 @@ Public Class Form1
         FS.Read(barray, 0, num)
         Try
             For temp = 0 To num - 1
-                If text Then
+                If asText Then
                     work += Chr(barray(temp))
                 Else
                     work += ByteToHex(barray(temp))
@@ -324,7 +324,7 @@ Public Class Form1
         End Try
         Return work
     End Function
-    ' wname: file name
+    ' Name: file name, "0" for the open file
     Public Function WriteToFile(ByVal offset As Integer, ByVal writemem() As Byte, Optional ByVal num As Integer = 1, Optional ByVal Name As String = "0") As String
         If Name = "0" Then Name = GlobalName
         Dim FS As System.IO.FileStream, x As Integer, written As String
@@ -485,7 +485,7 @@ Public Class Form1
         End If
         Try
             Dim stringadd As String, stringadd2 As String
-            Dim [nothing] As Integer = 0, Byteofdata() As Byte
+            Dim atBlockStart As Integer = 0, Byteofdata() As Byte
             Try
                 If TextBox1.Text.ToUpper.Replace("STG", "") = "EX" Then
                     TextBox1.Text = "EX00"
@@ -519,12 +519,12 @@ Public Class Form1
                     TextBox3.Text = "0"
                 End If
                 ' Names shorter than 4 characters throw here. The catch then uses "NEW0" with
-                ' randoms 0, and [nothing] = 1 places the entry at the start of the block.
+                ' randoms 0, and atBlockStart = 1 places the entry at the start of the block.
                 TextBox1.Text = TextBox1.Text.Substring(0, 4)
             Catch ex As Exception
                 TextBox3.Text = "0"
                 TextBox1.Text = "NEW0"
-                [nothing] = 1
+                atBlockStart = 1
             End Try
 
             ReDim Byteofdata(7)
@@ -563,7 +563,7 @@ Public Class Form1
                 offset = offset2 + Int32.Parse(ReadFromFile(offset2 + 4 + 8), Globalization.NumberStyles.HexNumber) * 8 + 8
             End If
             If opt = 0 Then offset = offset2
-            If [nothing] = 1 Then offset = offset1
+            If atBlockStart = 1 Then offset = offset1
             ' A count of 0001 means the block holds only its count line, so the entry goes right
             ' after it.
             If ReadFromFile(offset1 + 2, 2) = "0001" Then
@@ -600,7 +600,7 @@ Public Class Form1
             End If
             If NLines < 3 Then offset = FindASL()
 
-            If [nothing] = 1 Then
+            If atBlockStart = 1 Then
                 offset = offset1
                 nextone()
             End If
